@@ -900,7 +900,7 @@ namespace WindowsApplication1 {
             // The host object is created here, and every later call goes through it. Undo is saved
             // before the filter changes anything.
             Dogwaffle = Interaction.CreateObject("Dogwaffle.Dogwaffle_Class", "");
-            ((dynamic)Dogwaffle).dog_saveundo();
+            ((dynamic)Dogwaffle).dog_Saveundo();
 
             unchecked {
                 int a = 0;
