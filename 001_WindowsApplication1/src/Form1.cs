@@ -982,7 +982,8 @@ namespace WindowsApplication1 {
         /// <summary>
         /// Returns in degrees the angle of the line from point 1 to point 2, measured against the
         /// vertical. The atan of x/y is shifted by 180 degrees when y is negative, covering the
-        /// full circle. When both points share the same y, the result is 0.
+        /// full circle. When both points share the same y, the line is horizontal and the result
+        /// is 90 degrees, or -90 when point 1 lies right of point 2.
         /// </summary>
         public float AngleOf(float intX1, float intY1, float intX2, float intY2) {
 
@@ -998,7 +999,7 @@ namespace WindowsApplication1 {
 
                 angleOf = 0;
 
-                if (Y_Length > 0) {
+                if (Y_Length >= 0) {
 
                     angleOf = (float)(System.Math.Atan(X_Length / Y_Length));
 
