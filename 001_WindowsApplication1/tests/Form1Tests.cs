@@ -15,7 +15,7 @@ namespace WindowsApplication1 {
 
         private static readonly Dogwaffle.Dogwaffle_Class host = new Dogwaffle.Dogwaffle_Class();
 
-        private static string[] Run(Form1 form, Action act) {
+        private static string[] Run(Action act) {
             TextWriter console = Console.Out;
             StringWriter output = new StringWriter();
             Console.SetOut(output);
@@ -46,7 +46,7 @@ namespace WindowsApplication1 {
         }
 
         private static string[] Render(Form1 form) {
-            return Run(form, () => ((Button)Find(form, "Button1")).PerformClick());
+            return Run(() => ((Button)Find(form, "Button1")).PerformClick());
         }
 
         private static float[] Arguments(string line) {
@@ -57,7 +57,7 @@ namespace WindowsApplication1 {
         [Fact]
         public void LoadSavesUndoColoursTheDialogAndReadsTheBuffers() {
             Form1 form = new Form1();
-            string[] lines = Run(form, form.Show);
+            string[] lines = Run(form.Show);
             int pen = host.Dog_GetInterfacePen("background");
             int red = 0, green = 0, blue = 0;
             host.Dog_ColorToRGB(ref pen, ref red, ref green, ref blue);
@@ -80,7 +80,8 @@ namespace WindowsApplication1 {
             int barChanges = 0;
             bar.VisibleChanged += (sender, e) => barChanges++;
             string[] lines = Render(form);
-            Assert.Equal(new[] { "Dog_SetRbuffer(320x240)", "Dog_SetGbuffer(320x240)", "Dog_SetBbuffer(320x240)" }, lines.Take(3));
+            string size = "(" + host.Dog_BufferWidth + "x" + host.Dog_BufferHeight + ")";
+            Assert.Equal(new[] { "Dog_SetRbuffer" + size, "Dog_SetGbuffer" + size, "Dog_SetBbuffer" + size }, lines.Take(3));
             string[] novas = lines.Where(l => l.StartsWith("Dog_RenderNova(")).ToArray();
             Assert.Equal(6, novas.Length);
             foreach (string nova in novas) {
@@ -140,7 +141,7 @@ namespace WindowsApplication1 {
         public void SettingsOpensTheHostsLensFlareSettings() {
             Form1 form = Shown();
             ((TabControl)Find(form, "TabControl1")).SelectedIndex = 1;
-            string[] lines = Run(form, () => ((Button)Find(form, "Button2")).PerformClick());
+            string[] lines = Run(() => ((Button)Find(form, "Button2")).PerformClick());
             Assert.Equal(new[] { "Dog_FlareSettings()" }, lines);
             form.Close();
         }
