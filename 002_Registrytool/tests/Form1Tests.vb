@@ -38,9 +38,8 @@ Public Class Form1Tests
             layers.SetValue(first, "old")
             AddTheRegistryKey(first)
             AddTheRegistryKey(second)
-            Dim written As RegistryKey = Registry.CurrentUser.OpenSubKey(LayersPath)
-            Assert.Equal(" RUNASADMIN", written.GetValue(first))
-            Assert.Equal(" RUNASADMIN", written.GetValue(second))
+            Assert.Equal(" RUNASADMIN", layers.GetValue(first))
+            Assert.Equal(" RUNASADMIN", layers.GetValue(second))
         Finally
             layers.DeleteValue(first, False)
             layers.DeleteValue(second, False)
