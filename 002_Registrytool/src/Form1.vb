@@ -4,7 +4,7 @@ Public Class Form1
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
 
         Dim subKeyPath As String = "Software\Microsoft\Windows NT\CurrentVersion\AppCompatFlags\Layers\"
-        Dim newKey As RegistryKey
+        Dim newKey As RegistryKey = Nothing
         Dim valueName As String = TextBox1.Text
         Dim valueValue As String = Label3.Text
         Try
@@ -15,6 +15,8 @@ Public Class Form1
             newKey.SetValue(valueName, valueValue)
         Catch
             MsgBox("Unable to write to the registry." & vbLf & " We may not have sufficient permission" & vbLf & "Manual compatitibility settings may be requied." & vbLf & "Please set the applications compatibility mode to Run as administrator for best results.")
+        Finally
+            If newKey IsNot Nothing Then newKey.Close()
         End Try
 
         ' Runs on success or failure; closing the main form ends the application.

@@ -5,8 +5,8 @@ Imports Xunit
 'Runs Form1 as the program does, against Mono's own registry files.
 Public Class Form1Tests
 
-    'The key as Form1 names it: Mono keeps one handle a spelling in a process, so the tests read
-    'through the same one.
+    'The key as Form1 names it: Mono keeps one handle a spelling in a process, and Form1 closes
+    'its own after each write, so the test reads back through a fresh one.
     Private Const LayersPath As String = "Software\Microsoft\Windows NT\CurrentVersion\AppCompatFlags\Layers\"
 
     Private Shared Function Find(form As Form1, name As String) As Control
@@ -33,17 +33,20 @@ Public Class Form1Tests
     Public Sub TheButtonWritesTheValueNamedByTheApplicationAndCloses()
         Dim first As String = "/tmp/registrytool-tests/first.exe"
         Dim second As String = "/tmp/registrytool-tests/second.exe"
-        Dim layers As RegistryKey = Registry.CurrentUser.CreateSubKey(LayersPath)
-        Try
+        Using layers As RegistryKey = Registry.CurrentUser.CreateSubKey(LayersPath)
             layers.SetValue(first, "old")
-            AddTheRegistryKey(first)
-            AddTheRegistryKey(second)
-            Assert.Equal(" RUNASADMIN", layers.GetValue(first))
-            Assert.Equal(" RUNASADMIN", layers.GetValue(second))
-        Finally
-            layers.DeleteValue(first, False)
-            layers.DeleteValue(second, False)
-        End Try
+        End Using
+        AddTheRegistryKey(first)
+        AddTheRegistryKey(second)
+        Using layers As RegistryKey = Registry.CurrentUser.CreateSubKey(LayersPath)
+            Try
+                Assert.Equal(" RUNASADMIN", layers.GetValue(first))
+                Assert.Equal(" RUNASADMIN", layers.GetValue(second))
+            Finally
+                layers.DeleteValue(first, False)
+                layers.DeleteValue(second, False)
+            End Try
+        End Using
     End Sub
 
 End Class
