@@ -532,29 +532,29 @@ namespace WindowsApplication1 {
         public void DoStarry() {
             unchecked {
 
-                float z = default(float);
+                float bank = default(float);
 
                 long i = 0;
 
-                int dim_z = 0;
+                int height = 0;
 
-                float oldz = 0;
+                float depth = 0;
 
-                int xx = 0;
+                int width = 0;
 
-                int colors_to_change = 0;
+                int flare_odds = 0;
 
                 bool relativerotation = false;
 
-                float dx = 0;
-
                 float dy = 0;
+
+                float dx = 0;
 
                 float sx = 0;
 
                 float sy = 0;
 
-                float a = 0;
+                float bank_step = 0;
 
                 float red = 0;
 
@@ -578,7 +578,7 @@ namespace WindowsApplication1 {
 
                 bool addflares = false;
 
-                float asize = 0;
+                float flare_size = 0;
 
                 float opacity = 0;
 
@@ -586,9 +586,9 @@ namespace WindowsApplication1 {
 
                 float gamma = 0;
 
-                long paintinterval = 0;
+                long nova_count = 0;
 
-                bool climb = false;
+                bool drifting = false;
 
 
                 //do change
@@ -601,23 +601,23 @@ namespace WindowsApplication1 {
                 size = Convert.ToSingle(this.NumericUpDown1.Value);
 
 
-                dy = Convert.ToSingle(this.NumericUpDown5.Value);
-                dx = Convert.ToSingle(this.NumericUpDown6.Value);
+                dx = Convert.ToSingle(this.NumericUpDown5.Value);
+                dy = Convert.ToSingle(this.NumericUpDown6.Value);
                 // The box holds tenths of a degree per frame, and the division is decimal, so
                 // fractions survive.
-                a = Convert.ToSingle(this.NumericUpDown7.Value / 10);
+                bank_step = Convert.ToSingle(this.NumericUpDown7.Value / 10);
 
                 // Any nonzero drift switches depth scaling to the 1x..2x mode used further down.
-                if (dy != 0 | dx != 0) {
-                    climb = true;
+                if (dx != 0 | dy != 0) {
+                    drifting = true;
                 } else {
-                    climb = false;
+                    drifting = false;
                 }
 
-                paintinterval = Convert.ToInt64(NumericUpDown2.Value);
+                nova_count = Convert.ToInt64(NumericUpDown2.Value);
 
                 addflares = this.CheckBox3.Checked;
-                asize = Convert.ToSingle(this.NumericUpDown8.Value);
+                flare_size = Convert.ToSingle(this.NumericUpDown8.Value);
 
                 // The percentage in the box becomes a 0..1 opacity for the nova call.
                 opacity = Convert.ToSingle(this.NumericUpDown3.Value / 100);
@@ -628,12 +628,12 @@ namespace WindowsApplication1 {
 
                 relativerotation = this.CheckBox1.Checked;
 
-                colors_to_change = Convert.ToInt32(this.NumericUpDown10.Value);
+                flare_odds = Convert.ToInt32(this.NumericUpDown10.Value);
 
-                dim_z = Convert.ToInt32(((dynamic)Dogwaffle).Dog_BufferHeight);
+                height = Convert.ToInt32(((dynamic)Dogwaffle).Dog_BufferHeight);
 
 
-                xx = Convert.ToInt32(((dynamic)Dogwaffle).Dog_BufferWidth);
+                width = Convert.ToInt32(((dynamic)Dogwaffle).Dog_BufferWidth);
 
 
                 // This is the index of the last frame, so the loop below includes it.
@@ -647,17 +647,17 @@ namespace WindowsApplication1 {
                     red = 255;
                     green = 255;
                     blue = 255;
-                    // The loop is inclusive, so it paints paintinterval + 1 novas. The progress
+                    // The loop is inclusive, so it paints nova_count + 1 novas. The progress
                     // bar reaches 100 on the last one.
-                    for (i = 0; i <= paintinterval; i++) {
+                    for (i = 0; i <= nova_count; i++) {
 
-                        sx = (float)(VBMath.Rnd() * xx);
-                        sy = (float)(VBMath.Rnd() * dim_z);
+                        sx = (float)(VBMath.Rnd() * width);
+                        sy = (float)(VBMath.Rnd() * height);
                         if (relativerotation == true)
                         {
                             // With relative rotation, each nova's angle points it relative to the
                             // image centre.
-                            lensflareangle = AngleOf(sx, sy, (float)(xx / 2.0), (float)(dim_z / 2.0));
+                            lensflareangle = AngleOf(sx, sy, (float)(width / 2.0), (float)(height / 2.0));
                         }
 
 
@@ -665,7 +665,7 @@ namespace WindowsApplication1 {
                         ((dynamic)Dogwaffle).Dog_RenderNova((float)(size * VBMath.Rnd()), ref sx, ref sy, ref opacity, ref lensflareangle, (int)Math.Round(red), (int)Math.Round(green), (int)Math.Round(blue));
 
                         // The box's minimum of 2 keeps this divisor from being zero.
-                        ProgressBar1.Value = (int)Math.Round(i * (100.0 / paintinterval));
+                        ProgressBar1.Value = (int)Math.Round(i * (100.0 / nova_count));
 
                     }
 
@@ -682,10 +682,10 @@ namespace WindowsApplication1 {
 
                     // Columns: 0 = x, 1 = y, 2 = depth in 0..1, 3 = random size scale, 4 = flare
                     // flag (1 = lens flare, 0 = nova).
-                    points = new float[(int)paintinterval + 1, 5];
-                    for (i = 0; i <= paintinterval - 1; i++) {
-                        sx = (float)(VBMath.Rnd() * xx);
-                        sy = (float)(VBMath.Rnd() * dim_z);
+                    points = new float[(int)nova_count + 1, 5];
+                    for (i = 0; i <= nova_count - 1; i++) {
+                        sx = (float)(VBMath.Rnd() * width);
+                        sy = (float)(VBMath.Rnd() * height);
                         points[i, 0] = sx;
                         points[i, 1] = sy;
                         points[i, 2] = (float)(VBMath.Rnd());
@@ -696,7 +696,7 @@ namespace WindowsApplication1 {
                         // A star becomes a flare when a random integer in 0..n-1 equals n/2
                         // rounded down, so about 1 in n stars are flares. With n = 20 it must hit
                         // 10. With n = 0 both sides are 0, so every star becomes a flare.
-                        if (addflares == true && Conversion.Int(VBMath.Rnd() * colors_to_change) == Conversion.Int((colors_to_change / 2.0))) {
+                        if (addflares == true && Conversion.Int(VBMath.Rnd() * flare_odds) == Conversion.Int((flare_odds / 2.0))) {
                             points[i, 4] = (float)1;
                         }
                     }
@@ -707,64 +707,64 @@ namespace WindowsApplication1 {
                     for (frame = 0; frame <= total_frames; frame++) {
                         // The bank angle builds up every frame, so the whole field keeps rotating.
                         // A value of 15 in the box adds 1.5 degrees per frame.
-                        z = (float)(z + a);
+                        bank = (float)(bank + bank_step);
 
                         ((dynamic)Dogwaffle).Dog_GotoFrame(ref frame);
                         size = Convert.ToSingle(this.NumericUpDown1.Value);
 
-                        for (i = 0; i <= paintinterval - 1; i++) {
+                        for (i = 0; i <= nova_count - 1; i++) {
 
                             sx = points[i, 0];
                             sy = points[i, 1];
 
-                            sx = (float)(sx + dy);
+                            sx = (float)(sx + dx);
 
                             // Horizontal drift wraps around the image edges so stars never run
                             // out.
-                            if (sx > xx) {
+                            if (sx > width) {
                                 sx = 0;
                             }
 
                             if (sx < 0) {
-                                sx = xx;
+                                sx = width;
                             }
 
 
                             points[i, 0] = (float)(sx);
 
-                            sy = (float)(sy + dx);
+                            sy = (float)(sy + dy);
 
-                            if (sy > dim_z) {
+                            if (sy > height) {
                                 sy = 0;
                             }
 
                             if (sy < 0) {
-                                sy = dim_z;
+                                sy = height;
                             }
                             points[i, 1] = sy;
 
 
-                            oldz = points[i, 2];
+                            depth = points[i, 2];
 
 
-                            oldz = oldz + speed / 100.0f;
+                            depth = depth + speed / 100.0f;
 
                             // Once a star passes the viewer, it restarts far away at a new random
                             // spot. Only the stored position is replaced; this frame still draws
                             // from sx and sy.
-                            if (oldz > 1) {
-                                oldz = 0;
-                                points[i, 0] = (float)((VBMath.Rnd() * (xx - 1)));
-                                points[i, 1] = (float)((VBMath.Rnd() * (dim_z - 1)));
+                            if (depth > 1) {
+                                depth = 0;
+                                points[i, 0] = (float)((VBMath.Rnd() * (width - 1)));
+                                points[i, 1] = (float)((VBMath.Rnd() * (height - 1)));
                             }
 
 
                             // With negative speed, a star that has receded fully comes back at the
                             // near depth instead.
-                            if (oldz < 0) {
-                                oldz = 1;
-                                points[i, 0] = (float)((VBMath.Rnd() * (xx - 1)));
-                                points[i, 1] = (float)((VBMath.Rnd() * (dim_z - 1)));
+                            if (depth < 0) {
+                                depth = 1;
+                                points[i, 0] = (float)((VBMath.Rnd() * (width - 1)));
+                                points[i, 1] = (float)((VBMath.Rnd() * (height - 1)));
                             }
 
 
@@ -774,41 +774,41 @@ namespace WindowsApplication1 {
                             // Rotation and depth scaling work around the image centre, so the
                             // coordinates are shifted to be centre-relative and shifted back
                             // afterwards.
-                            sx = (float)(sx - xx / 2.0);
-                            sy = (float)(sy - dim_z / 2.0);
+                            sx = (float)(sx - width / 2.0);
+                            sy = (float)(sy - height / 2.0);
 
-                            if (z != 0) {
-								RotatePoint(z, ref sx, ref sy);
+                            if (bank != 0) {
+								RotatePoint(bank, ref sx, ref sy);
                             }
 
 
                             // With drift, stars spread from 1x to 2x their distance from the
                             // centre as depth grows. Without drift, they spread from the centre
                             // itself (0x) out to 1x.
-                            if (climb) {
-                                sx = sx + sx * oldz;
-                                sy = sy + sy * oldz;
+                            if (drifting) {
+                                sx = sx + sx * depth;
+                                sy = sy + sy * depth;
                             } else {
-                                sx = sx * oldz;
-                                sy = sy * oldz;
+                                sx = sx * depth;
+                                sy = sy * depth;
                             }
 
-                            sx = (float)(sx + xx / 2.0);
-                            sy = (float)(sy + dim_z / 2.0);
+                            sx = (float)(sx + width / 2.0);
+                            sy = (float)(sy + height / 2.0);
 
 
 
                             // A star pushed more than one size beyond any edge has its depth reset
                             // to 0. It then grows again from the centre at its stored position.
-                            if (sx < 0 - size | sx > xx + size | sy < 0 - size | sy > dim_z + size) {
-                                oldz = 0;
+                            if (sx < 0 - size | sx > width + size | sy < 0 - size | sy > height + size) {
+                                depth = 0;
                             }
 
-                            points[i, 2] = (float)(oldz);
+                            points[i, 2] = (float)(depth);
 
                             // Brightness follows depth, so near stars are brighter. Depth 0.5
                             // gives grey level 127.5, which rounds to 128.
-                            red = oldz * 255;
+                            red = depth * 255;
 
                             if (red > 255) {
                                 red = 255;
@@ -819,8 +819,8 @@ namespace WindowsApplication1 {
 
                             // Stars dim over the last quarter of depth so they do not vanish
                             // abruptly. Depth 0.875 gives fade 1 - 0.125*4 = 0.5.
-                            if (oldz > 0.75) {
-                                fade = Convert.ToSingle(1 - (oldz - 0.75) * 4);
+                            if (depth > 0.75) {
+                                fade = Convert.ToSingle(1 - (depth - 0.75) * 4);
                             } else {
                                 fade = 1;
                             }
@@ -828,13 +828,13 @@ namespace WindowsApplication1 {
 
                             if (relativerotation == true)
                             {
-                                lensflareangle = AngleOf(sx, sy, (float)(xx / 2.0), (float)(dim_z / 2.0));
+                                lensflareangle = AngleOf(sx, sy, (float)(width / 2.0), (float)(height / 2.0));
                             }
                             if (points[i, 4] == 0) {
 
 
 
-                                ((dynamic)Dogwaffle).Dog_RenderNova((float)(size * oldz * points[i, 3]), ref sx, ref sy, ref opacity, ref lensflareangle, (int)Math.Round((float)(red * fade)), (int)Math.Round((float)(green * fade)), (int)Math.Round((float)(blue * fade)));
+                                ((dynamic)Dogwaffle).Dog_RenderNova((float)(size * depth * points[i, 3]), ref sx, ref sy, ref opacity, ref lensflareangle, (int)Math.Round((float)(red * fade)), (int)Math.Round((float)(green * fade)), (int)Math.Round((float)(blue * fade)));
 
                             } else {
                                 // Flares get an eased fade. They are also scaled by depth squared,
@@ -842,7 +842,7 @@ namespace WindowsApplication1 {
                                 fade = smoothstep(0, 1, fade);
 
 
-                                ((dynamic)Dogwaffle).Dog_RenderLensFlare((float)(asize * (oldz * oldz) * fade * points[i, 3]), ref sx, ref sy, ref lensflareangle, (int)Math.Round((float)(red * fade)), (int)Math.Round((float)(green * fade)), (int)Math.Round((float)(blue * fade)));
+                                ((dynamic)Dogwaffle).Dog_RenderLensFlare((float)(flare_size * (depth * depth) * fade * points[i, 3]), ref sx, ref sy, ref lensflareangle, (int)Math.Round((float)(red * fade)), (int)Math.Round((float)(green * fade)), (int)Math.Round((float)(blue * fade)));
 
                             }
                         }
