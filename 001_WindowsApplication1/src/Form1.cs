@@ -874,19 +874,19 @@ namespace WindowsApplication1 {
         public float smoothstep(float a, float b, float x) {
             unchecked {
 
-                float Function_smoothstep = default(float);
+                float result = default(float);
 
                 if (x < a) {
-                    Function_smoothstep = 0;
+                    result = 0;
                 } else if (x >= b) {
-                    Function_smoothstep = 1;
+                    result = 1;
                 } else {
 
                     x = (x - a) / (b - a);
-                    Function_smoothstep = x * x * (3 - 2 * x);
+                    result = x * x * (3 - 2 * x);
 
                 }
-                return Function_smoothstep;
+                return result;
             }
 
         }
@@ -903,20 +903,20 @@ namespace WindowsApplication1 {
             ((dynamic)Dogwaffle).dog_Saveundo();
 
             unchecked {
-                int a = 0;
-                int b = default(int);
-                int g = 0;
-                int r = default(int);
+                int blue = 0;
+                int pen = default(int);
+                int green = 0;
+                int red = default(int);
 
                 // Failure to read the interface colour only leaves the default background.
                 try {
 
-                    b = Conversions.ToInteger(((dynamic)Dogwaffle).Dog_GetInterfacePen("background"));
+                    pen = Conversions.ToInteger(((dynamic)Dogwaffle).Dog_GetInterfacePen("background"));
 
 
-                    ((dynamic)Dogwaffle).Dog_ColorToRGB(ref b, ref r, ref g, ref a);
+                    ((dynamic)Dogwaffle).Dog_ColorToRGB(ref pen, ref red, ref green, ref blue);
 
-                    this.BackColor = Color.FromArgb(r, g, a);
+                    this.BackColor = Color.FromArgb(red, green, blue);
 
 
                 } catch (Exception) {
@@ -985,37 +985,37 @@ namespace WindowsApplication1 {
         /// full circle. When both points share the same y, the line is horizontal and the result
         /// is 90 degrees, or -90 when point 1 lies right of point 2.
         /// </summary>
-        public float AngleOf(float intX1, float intY1, float intX2, float intY2) {
+        public float AngleOf(float x1, float y1, float x2, float y2) {
 
             unchecked {
-                float angleOf = default(float);
+                float angle = default(float);
 
-                const float RADIAN = 3.14159265358979f;
+                const float PI = (float)System.Math.PI;
                 float X_Length = 0;
                 float Y_Length = 0;
 
-                X_Length = (intX2 - intX1);
-                Y_Length = (intY1 - intY2);
+                X_Length = (x2 - x1);
+                Y_Length = (y1 - y2);
 
-                angleOf = 0;
+                angle = 0;
 
                 if (Y_Length >= 0) {
 
-                    angleOf = (float)(System.Math.Atan(X_Length / Y_Length));
+                    angle = (float)(System.Math.Atan(X_Length / Y_Length));
 
                 }
 
                 if (Y_Length < 0) {
 
-                    angleOf = (float)(System.Math.Atan(X_Length / Y_Length) + RADIAN);
+                    angle = (float)(System.Math.Atan(X_Length / Y_Length) + PI);
 
                 }
 
                 // Radians to degrees. For example, a point straight left of the centre gives
                 // atan(inf) = 90 degrees.
-                angleOf = angleOf * (180.0f / RADIAN);
+                angle = angle * (180.0f / PI);
 
-                return angleOf;
+                return angle;
             }
         }
     }
