@@ -582,10 +582,6 @@ namespace WindowsApplication1 {
 
                 float opacity = 0;
 
-                long points_on_screen = 0;
-
-                float gamma = 0;
-
                 long nova_count = 0;
 
                 bool drifting = false;
@@ -596,7 +592,6 @@ namespace WindowsApplication1 {
                 ((dynamic)Dogwaffle).Dog_SetGbuffer(ref this.maingbuffer);
                 ((dynamic)Dogwaffle).Dog_SetBbuffer(ref this.mainbbuffer);
 
-                points_on_screen = Convert.ToInt64(this.NumericUpDown3.Value);
 
                 size = Convert.ToSingle(this.NumericUpDown1.Value);
 
@@ -623,8 +618,7 @@ namespace WindowsApplication1 {
                 opacity = Convert.ToSingle(this.NumericUpDown3.Value / 100);
 
 
-                gamma = Convert.ToSingle(this.NumericUpDown9.Value);
-                lensflareangle = gamma;
+                lensflareangle = Convert.ToSingle(this.NumericUpDown9.Value);
 
                 relativerotation = this.CheckBox1.Checked;
 
@@ -637,7 +631,7 @@ namespace WindowsApplication1 {
 
 
                 // This is the index of the last frame, so the loop below includes it.
-                total_frames = Convert.ToInt32(Operators.SubtractObject(((dynamic)Dogwaffle).dog_GetTotalFrames(), 1));
+                total_frames = Convert.ToInt32(((dynamic)Dogwaffle).dog_GetTotalFrames()) - 1;
                 if (this.CheckBox2.Checked == false)
                 {
 
@@ -651,8 +645,8 @@ namespace WindowsApplication1 {
                     // bar reaches 100 on the last one.
                     for (i = 0; i <= nova_count; i++) {
 
-                        sx = (float)(VBMath.Rnd() * width);
-                        sy = (float)(VBMath.Rnd() * height);
+                        sx = VBMath.Rnd() * width;
+                        sy = VBMath.Rnd() * height;
                         if (relativerotation == true)
                         {
                             // With relative rotation, each nova's angle points it relative to the
@@ -662,7 +656,7 @@ namespace WindowsApplication1 {
 
 
 
-                        ((dynamic)Dogwaffle).Dog_RenderNova((float)(size * VBMath.Rnd()), ref sx, ref sy, ref opacity, ref lensflareangle, (int)Math.Round(red), (int)Math.Round(green), (int)Math.Round(blue));
+                        ((dynamic)Dogwaffle).Dog_RenderNova(size * VBMath.Rnd(), ref sx, ref sy, ref opacity, ref lensflareangle, (int)Math.Round(red), (int)Math.Round(green), (int)Math.Round(blue));
 
                         // The box's minimum of 2 keeps this divisor from being zero.
                         ProgressBar1.Value = (int)Math.Round(i * (100.0 / nova_count));
@@ -684,20 +678,20 @@ namespace WindowsApplication1 {
                     // flag (1 = lens flare, 0 = nova).
                     points = new float[(int)nova_count + 1, 5];
                     for (i = 0; i <= nova_count - 1; i++) {
-                        sx = (float)(VBMath.Rnd() * width);
-                        sy = (float)(VBMath.Rnd() * height);
+                        sx = VBMath.Rnd() * width;
+                        sy = VBMath.Rnd() * height;
                         points[i, 0] = sx;
                         points[i, 1] = sy;
-                        points[i, 2] = (float)(VBMath.Rnd());
-                        points[i, 3] = (float)(VBMath.Rnd());
-                        points[i, 4] = (float)0;
+                        points[i, 2] = VBMath.Rnd();
+                        points[i, 3] = VBMath.Rnd();
+                        points[i, 4] = 0;
 
 
                         // A star becomes a flare when a random integer in 0..n-1 equals n/2
                         // rounded down, so about 1 in n stars are flares. With n = 20 it must hit
                         // 10. With n = 0 both sides are 0, so every star becomes a flare.
                         if (addflares == true && Conversion.Int(VBMath.Rnd() * flare_odds) == Conversion.Int((flare_odds / 2.0))) {
-                            points[i, 4] = (float)1;
+                            points[i, 4] = 1;
                         }
                     }
                     // Depth advances by speed/100 per frame. The default of 5 gives 1.25/100 =
@@ -707,7 +701,7 @@ namespace WindowsApplication1 {
                     for (frame = 0; frame <= total_frames; frame++) {
                         // The bank angle builds up every frame, so the whole field keeps rotating.
                         // A value of 15 in the box adds 1.5 degrees per frame.
-                        bank = (float)(bank + bank_step);
+                        bank = bank + bank_step;
 
                         ((dynamic)Dogwaffle).Dog_GotoFrame(ref frame);
                         size = Convert.ToSingle(this.NumericUpDown1.Value);
@@ -717,7 +711,7 @@ namespace WindowsApplication1 {
                             sx = points[i, 0];
                             sy = points[i, 1];
 
-                            sx = (float)(sx + dx);
+                            sx = sx + dx;
 
                             // Horizontal drift wraps around the image edges so stars never run
                             // out.
@@ -730,9 +724,9 @@ namespace WindowsApplication1 {
                             }
 
 
-                            points[i, 0] = (float)(sx);
+                            points[i, 0] = sx;
 
-                            sy = (float)(sy + dy);
+                            sy = sy + dy;
 
                             if (sy > height) {
                                 sy = 0;
@@ -754,8 +748,8 @@ namespace WindowsApplication1 {
                             // from sx and sy.
                             if (depth > 1) {
                                 depth = 0;
-                                points[i, 0] = (float)((VBMath.Rnd() * (width - 1)));
-                                points[i, 1] = (float)((VBMath.Rnd() * (height - 1)));
+                                points[i, 0] = VBMath.Rnd() * (width - 1);
+                                points[i, 1] = VBMath.Rnd() * (height - 1);
                             }
 
 
@@ -763,8 +757,8 @@ namespace WindowsApplication1 {
                             // near depth instead.
                             if (depth < 0) {
                                 depth = 1;
-                                points[i, 0] = (float)((VBMath.Rnd() * (width - 1)));
-                                points[i, 1] = (float)((VBMath.Rnd() * (height - 1)));
+                                points[i, 0] = VBMath.Rnd() * (width - 1);
+                                points[i, 1] = VBMath.Rnd() * (height - 1);
                             }
 
 
@@ -804,7 +798,7 @@ namespace WindowsApplication1 {
                                 depth = 0;
                             }
 
-                            points[i, 2] = (float)(depth);
+                            points[i, 2] = depth;
 
                             // Brightness follows depth, so near stars are brighter. Depth 0.5
                             // gives grey level 127.5, which rounds to 128.
@@ -834,7 +828,7 @@ namespace WindowsApplication1 {
 
 
 
-                                ((dynamic)Dogwaffle).Dog_RenderNova((float)(size * depth * points[i, 3]), ref sx, ref sy, ref opacity, ref lensflareangle, (int)Math.Round((float)(red * fade)), (int)Math.Round((float)(green * fade)), (int)Math.Round((float)(blue * fade)));
+                                ((dynamic)Dogwaffle).Dog_RenderNova(size * depth * points[i, 3], ref sx, ref sy, ref opacity, ref lensflareangle, (int)Math.Round(red * fade), (int)Math.Round(green * fade), (int)Math.Round(blue * fade));
 
                             } else {
                                 // Flares get an eased fade. They are also scaled by depth squared,
@@ -842,7 +836,7 @@ namespace WindowsApplication1 {
                                 fade = smoothstep(0, 1, fade);
 
 
-                                ((dynamic)Dogwaffle).Dog_RenderLensFlare((float)(flare_size * (depth * depth) * fade * points[i, 3]), ref sx, ref sy, ref lensflareangle, (int)Math.Round((float)(red * fade)), (int)Math.Round((float)(green * fade)), (int)Math.Round((float)(blue * fade)));
+                                ((dynamic)Dogwaffle).Dog_RenderLensFlare(flare_size * (depth * depth) * fade * points[i, 3], ref sx, ref sy, ref lensflareangle, (int)Math.Round(red * fade), (int)Math.Round(green * fade), (int)Math.Round(blue * fade));
 
                             }
                         }
