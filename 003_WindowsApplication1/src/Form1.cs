@@ -2,7 +2,6 @@ using Microsoft.VisualBasic;
 using Microsoft.VisualBasic.CompilerServices;
 using System;
 using System.Drawing;
-using System.Runtime.CompilerServices;
 using System.Windows.Forms;
 
 namespace WindowsApplication1
@@ -29,8 +28,8 @@ namespace WindowsApplication1
 		{
 			// Both host objects are late-bound and created only when the form loads. Every call
 			// below depends on them.
-			this.Dogwaffle = RuntimeHelpers.GetObjectValue(Interaction.CreateObject("Dogwaffle.Dogwaffle_Class", ""));
-			this.Dogwaffle3D = RuntimeHelpers.GetObjectValue(Interaction.CreateObject("Dogwaffle.Dogwaffle3D_Class", ""));
+			this.Dogwaffle = Interaction.CreateObject("Dogwaffle.Dogwaffle_Class", "");
+			this.Dogwaffle3D = Interaction.CreateObject("Dogwaffle.Dogwaffle3D_Class", "");
 			int penColor = Conversions.ToInteger(NewLateBinding.LateGet(this.Dogwaffle, null, "Dog_GetInterfacePen", new object[] { "background" }, null, null, null));
 			int blue = 0;
 			int green = 0;
@@ -42,19 +41,19 @@ namespace WindowsApplication1
 			NewLateBinding.LateCall(this.Dogwaffle, null, "Dog_ColorToRGB", arguments, null, null, copyBack, true);
 			if (copyBack[0])
 			{
-				penColor = (int)Conversions.ChangeType(RuntimeHelpers.GetObjectValue(arguments[0]), typeof(int));
+				penColor = (int)Conversions.ChangeType(arguments[0], typeof(int));
 			}
 			if (copyBack[1])
 			{
-				red = (int)Conversions.ChangeType(RuntimeHelpers.GetObjectValue(arguments[1]), typeof(int));
+				red = (int)Conversions.ChangeType(arguments[1], typeof(int));
 			}
 			if (copyBack[2])
 			{
-				green = (int)Conversions.ChangeType(RuntimeHelpers.GetObjectValue(arguments[2]), typeof(int));
+				green = (int)Conversions.ChangeType(arguments[2], typeof(int));
 			}
 			if (copyBack[3])
 			{
-				blue = (int)Conversions.ChangeType(RuntimeHelpers.GetObjectValue(arguments[3]), typeof(int));
+				blue = (int)Conversions.ChangeType(arguments[3], typeof(int));
 			}
 			base.BackColor = Color.FromArgb(red, green, blue);
 			// The undo step is saved once when the dialog loads, before any drawing. One undo
@@ -83,21 +82,21 @@ namespace WindowsApplication1
 				{
 					// Rnd is in [0,1), so a coordinate scaled by tw-1 and rounded stays within
 					// 0..tw-1. For example, tw=640 gives 0..639.
-					int x1 = checked((int)Math.Round((double)(VBMath.Rnd() * (this.tw - 1))));
-					int y1 = checked((int)Math.Round((double)(VBMath.Rnd() * (this.th - 1))));
-					int x2 = checked((int)Math.Round((double)(VBMath.Rnd() * (this.tw - 1))));
-					int y2 = checked((int)Math.Round((double)(VBMath.Rnd() * (this.th - 1))));
-					int x3 = checked((int)Math.Round((double)(VBMath.Rnd() * (this.tw - 1))));
-					int y3 = checked((int)Math.Round((double)(VBMath.Rnd() * (this.th - 1))));
-					int red1 = checked((int)Math.Round((double)(VBMath.Rnd() * 255f)));
-					int green1 = checked((int)Math.Round((double)(VBMath.Rnd() * 255f)));
-					int blue1 = checked((int)Math.Round((double)(VBMath.Rnd() * 255f)));
-					int red2 = checked((int)Math.Round((double)(VBMath.Rnd() * 255f)));
-					int green2 = checked((int)Math.Round((double)(VBMath.Rnd() * 255f)));
-					int blue2 = checked((int)Math.Round((double)(VBMath.Rnd() * 255f)));
-					int red3 = checked((int)Math.Round((double)(VBMath.Rnd() * 255f)));
-					int green3 = checked((int)Math.Round((double)(VBMath.Rnd() * 255f)));
-					int blue3 = checked((int)Math.Round((double)(VBMath.Rnd() * 255f)));
+					int x1 = checked((int)Math.Round(VBMath.Rnd() * (this.tw - 1)));
+					int y1 = checked((int)Math.Round(VBMath.Rnd() * (this.th - 1)));
+					int x2 = checked((int)Math.Round(VBMath.Rnd() * (this.tw - 1)));
+					int y2 = checked((int)Math.Round(VBMath.Rnd() * (this.th - 1)));
+					int x3 = checked((int)Math.Round(VBMath.Rnd() * (this.tw - 1)));
+					int y3 = checked((int)Math.Round(VBMath.Rnd() * (this.th - 1)));
+					int red1 = checked((int)Math.Round(VBMath.Rnd() * 255f));
+					int green1 = checked((int)Math.Round(VBMath.Rnd() * 255f));
+					int blue1 = checked((int)Math.Round(VBMath.Rnd() * 255f));
+					int red2 = checked((int)Math.Round(VBMath.Rnd() * 255f));
+					int green2 = checked((int)Math.Round(VBMath.Rnd() * 255f));
+					int blue2 = checked((int)Math.Round(VBMath.Rnd() * 255f));
+					int red3 = checked((int)Math.Round(VBMath.Rnd() * 255f));
+					int green3 = checked((int)Math.Round(VBMath.Rnd() * 255f));
+					int blue3 = checked((int)Math.Round(VBMath.Rnd() * 255f));
 					object[] arguments = new object[] { x1, y1, x2, y2, x3, y3, red1, green1, blue1, red2, green2, blue2, red3, green3, blue3 };
 					// Every argument is marked for copy-back, so values written by the callee
 					// overwrite these locals. They are rolled again on the next pass.
@@ -109,63 +108,63 @@ namespace WindowsApplication1
 					NewLateBinding.LateCall(this.Dogwaffle3D, null, "triangle", arguments, null, null, copyBack, true);
 					if (copyBack[0])
 					{
-						x1 = (int)Conversions.ChangeType(RuntimeHelpers.GetObjectValue(arguments[0]), typeof(int));
+						x1 = (int)Conversions.ChangeType(arguments[0], typeof(int));
 					}
 					if (copyBack[1])
 					{
-						y1 = (int)Conversions.ChangeType(RuntimeHelpers.GetObjectValue(arguments[1]), typeof(int));
+						y1 = (int)Conversions.ChangeType(arguments[1], typeof(int));
 					}
 					if (copyBack[2])
 					{
-						x2 = (int)Conversions.ChangeType(RuntimeHelpers.GetObjectValue(arguments[2]), typeof(int));
+						x2 = (int)Conversions.ChangeType(arguments[2], typeof(int));
 					}
 					if (copyBack[3])
 					{
-						y2 = (int)Conversions.ChangeType(RuntimeHelpers.GetObjectValue(arguments[3]), typeof(int));
+						y2 = (int)Conversions.ChangeType(arguments[3], typeof(int));
 					}
 					if (copyBack[4])
 					{
-						x3 = (int)Conversions.ChangeType(RuntimeHelpers.GetObjectValue(arguments[4]), typeof(int));
+						x3 = (int)Conversions.ChangeType(arguments[4], typeof(int));
 					}
 					if (copyBack[5])
 					{
-						y3 = (int)Conversions.ChangeType(RuntimeHelpers.GetObjectValue(arguments[5]), typeof(int));
+						y3 = (int)Conversions.ChangeType(arguments[5], typeof(int));
 					}
 					if (copyBack[6])
 					{
-						red1 = (int)Conversions.ChangeType(RuntimeHelpers.GetObjectValue(arguments[6]), typeof(int));
+						red1 = (int)Conversions.ChangeType(arguments[6], typeof(int));
 					}
 					if (copyBack[7])
 					{
-						green1 = (int)Conversions.ChangeType(RuntimeHelpers.GetObjectValue(arguments[7]), typeof(int));
+						green1 = (int)Conversions.ChangeType(arguments[7], typeof(int));
 					}
 					if (copyBack[8])
 					{
-						blue1 = (int)Conversions.ChangeType(RuntimeHelpers.GetObjectValue(arguments[8]), typeof(int));
+						blue1 = (int)Conversions.ChangeType(arguments[8], typeof(int));
 					}
 					if (copyBack[9])
 					{
-						red2 = (int)Conversions.ChangeType(RuntimeHelpers.GetObjectValue(arguments[9]), typeof(int));
+						red2 = (int)Conversions.ChangeType(arguments[9], typeof(int));
 					}
 					if (copyBack[10])
 					{
-						green2 = (int)Conversions.ChangeType(RuntimeHelpers.GetObjectValue(arguments[10]), typeof(int));
+						green2 = (int)Conversions.ChangeType(arguments[10], typeof(int));
 					}
 					if (copyBack[11])
 					{
-						blue2 = (int)Conversions.ChangeType(RuntimeHelpers.GetObjectValue(arguments[11]), typeof(int));
+						blue2 = (int)Conversions.ChangeType(arguments[11], typeof(int));
 					}
 					if (copyBack[12])
 					{
-						red3 = (int)Conversions.ChangeType(RuntimeHelpers.GetObjectValue(arguments[12]), typeof(int));
+						red3 = (int)Conversions.ChangeType(arguments[12], typeof(int));
 					}
 					if (copyBack[13])
 					{
-						green3 = (int)Conversions.ChangeType(RuntimeHelpers.GetObjectValue(arguments[13]), typeof(int));
+						green3 = (int)Conversions.ChangeType(arguments[13], typeof(int));
 					}
 					if (copyBack[14])
 					{
-						blue3 = (int)Conversions.ChangeType(RuntimeHelpers.GetObjectValue(arguments[14]), typeof(int));
+						blue3 = (int)Conversions.ChangeType(arguments[14], typeof(int));
 					}
 					// The preview is redrawn after the 9th, 19th, 29th... triangle, because i
 					// starts at 1. This keeps progress visible without refreshing after every
@@ -218,11 +217,11 @@ namespace WindowsApplication1
 					NewLateBinding.LateCall(this.Dogwaffle3D, null, "Circle_Feathered", arguments, null, null, copyBack, true);
 					if (copyBack[8])
 					{
-						this.tw = (int)Conversions.ChangeType(RuntimeHelpers.GetObjectValue(arguments[8]), typeof(int));
+						this.tw = (int)Conversions.ChangeType(arguments[8], typeof(int));
 					}
 					if (copyBack[9])
 					{
-						this.th = (int)Conversions.ChangeType(RuntimeHelpers.GetObjectValue(arguments[9]), typeof(int));
+						this.th = (int)Conversions.ChangeType(arguments[9], typeof(int));
 					}
 					// Here i starts at 0, so the refresh falls after every 10th circle.
 					if (i % 10 == 9)
