@@ -546,9 +546,9 @@ namespace WindowsApplication1 {
 
                 bool relativerotation = false;
 
-                float dy = 0;
-
                 float dx = 0;
+
+                float dy = 0;
 
                 float sx = 0;
 
